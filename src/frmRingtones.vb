@@ -116,6 +116,9 @@ Public Class frmRingtones
 
                 End Try
 
+                ' The hidden start screen closes too, and its Closing handler asks only when this
+                ' is not set.
+                frmMain2.okClicked = True
                 Application.Exit()
             Catch ex As Exception
             End Try
