@@ -9,7 +9,7 @@ Public Class ContactListTests
                 main.btnRingtones.PerformClick()
                 Dim list As KeepMyTones.frmRingtones = Shown(Of KeepMyTones.frmRingtones)()
                 Assert.Equal("Loading...", list.lvContacts.Items(0).Text)
-                list = ContactList(main)
+                Loaded(list)
                 Assert.Equal({"Adams, Jane=Yes", "Baker, Tom=No"}, Rows(list))
                 TestFile("contacts.txt", "Adams, Jane", "Baker, Tom" & vbTab & "/tones/b.wma", "Clark, Ann")
                 list.MenuItem9.PerformClick()

@@ -107,7 +107,11 @@ Module UiDriver
     ''' <summary>frmRingtones as the start screen opens it, once its list is loaded.</summary>
     Public Function ContactList(ByVal main As KeepMyTones.frmMain2) As KeepMyTones.frmRingtones
         main.btnRingtones.PerformClick()
-        Dim list As KeepMyTones.frmRingtones = Shown(Of KeepMyTones.frmRingtones)()
+        Return Loaded(Shown(Of KeepMyTones.frmRingtones)())
+    End Function
+
+    ''' <summary>The list, once its timer has replaced "Loading..." with the contacts.</summary>
+    Public Function Loaded(ByVal list As KeepMyTones.frmRingtones) As KeepMyTones.frmRingtones
         WaitFor(Function() list.lvContacts.Items.Count > 0 AndAlso list.lvContacts.Items(0).Text <> "Loading...")
         Return list
     End Function
