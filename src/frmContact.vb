@@ -184,12 +184,13 @@ Public Class frmContact
         Try
 
             ofdBrowseRingtone.InitialDirectory = "\My Documents\My Ringtones\"
-            ofdBrowseRingtone.ShowDialog()
+            ' A Cancel ends here, before the path that Play uses is touched. After an earlier
+            ' browse the file name still holds that file, so it must not be written again.
+            If ofdBrowseRingtone.ShowDialog() <> DialogResult.OK Then Exit Sub
 
 
             TempRingtonePath = ofdBrowseRingtone.FileName
 
-            ' Only an empty FileName ends here; the dialog result is not checked.
             If TempRingtonePath = "" Then
                 Exit Sub
             End If
@@ -248,6 +249,8 @@ Public Class frmContact
     End Sub
 
     Private Sub btnPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlay.Click
+        ' A sound that still plays is stopped and closed first, so that its handle is not lost.
+        btnStop_Click(sender, e)
         Me.btnPlay.Enabled = False
         ' Dispatch is by the last three letters of the path. Only MP3 and WMA make a sound.
         If strFileType.ToUpper = "MP3" Then
@@ -269,10 +272,11 @@ Public Class frmContact
             stop_track()
         ElseIf strFileType.ToUpper = "WMA" Then
             ' Stopping with process scope ends the sounds this process started, and only then is
-            ' the handle closed.
+            ' the handle closed, once, and reset.
             SndStop(SND_SCOPE_PROCESS, System.IntPtr.Zero)
 
-            SndClose(mySound)
+            If mySound <> System.IntPtr.Zero Then SndClose(mySound)
+            mySound = System.IntPtr.Zero
         ElseIf strFileType.ToUpper = "WAV" Then
 
         End If
@@ -289,9 +293,12 @@ Public Class frmContact
         fmod_Init(44100, 16, 0)
         Dim fstream As IntPtr = fmod_getStream(TempRingtonePath)
 
-        ' The stream is opened from the pointer built by fmod_getStream. The length is read from
-        ' the returned handle.
+        ' The stream is opened from the pointer built by fmod_getStream, whose buffer stays pinned
+        ' until FMOD has read it. The length is read from the returned handle.
         soundHandle = fmod_Open(fstream, 304, 0, 0)
+        If gch.IsAllocated Then
+            gch.Free()
+        End If
 
         currentSoundLength = fmod_GetLength(soundHandle)
 
@@ -307,12 +314,13 @@ Public Class frmContact
     Dim uPausePosition As UInteger
 
     Private Sub stop_track()
-        ' A zero handle means nothing was opened, so Stop before any Play does nothing. The
-        ' position is saved before the stream stops.
+        ' A zero handle means nothing is open, so Stop before any Play, or a second Stop, does
+        ' nothing. The position is saved before the stream stops.
         If soundHandle.ToInt32 > 0 Then
             uPausePosition = fmod_GetPosition(soundHandle)
             fmod_Stop(soundHandle)
             fmod_Close()
+            soundHandle = IntPtr.Zero
         End If
     End Sub
 
@@ -321,7 +329,6 @@ Public Class frmContact
         ' string. For example, "\a.mp3" becomes 6 bytes plus one zero byte.
         Dim Buffer() As Byte = System.Text.Encoding.Default.GetBytes(filename & Chr(0))
 
-        Dim gch As System.Runtime.InteropServices.GCHandle
         gch = System.Runtime.InteropServices.GCHandle.Alloc(Buffer, System.Runtime.InteropServices.GCHandleType.Pinned)
         Dim returnIntPtr As IntPtr
         ' On runtime major version 1 the pointer handed to FMOD starts 4 bytes past the pinned
@@ -331,11 +338,9 @@ Public Class frmContact
         Else
             returnIntPtr = gch.AddrOfPinnedObject()
         End If
-        If gch.IsAllocated Then
-            gch.Free()
-        End If
         Return returnIntPtr
     End Function
+    Dim gch As System.Runtime.InteropServices.GCHandle
 #End Region
 
 End Class

@@ -7,8 +7,9 @@ Public Class frmMain2
     ''Close Form Event
     Private Sub Form1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' Closing the form goes through the same quit confirmation as the Exit menu item, unless a
-        ' Yes to it already started the quit.
+        ' Yes to it already started the quit. A No keeps the form open.
         If Not okClicked Then ExitApp()
+        e.Cancel = Not okClicked
     End Sub
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

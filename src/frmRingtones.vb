@@ -143,13 +143,14 @@ Public Class frmRingtones
         'Save Ringtone
         Try
 
-            ofdSaveFile.ShowDialog()
+            Dim SaveRes As DialogResult = ofdSaveFile.ShowDialog()
 
             Dim strFile As String = ofdSaveFile.FileName
 
-            ' Cancel is detected by the file name staying at the dialog's default "RingtoneBackup"
-            ' or being empty, since the dialog result is not checked.
-            If strFile.ToUpper = "RINGTONEBACKUP" Or strFile = "" Then
+            ' Cancel is detected by the dialog result, and also by the file name staying at the
+            ' dialog's default "RingtoneBackup" or being empty. After an earlier save the file name
+            ' keeps that path, so a Cancel must not write to it again.
+            If SaveRes <> DialogResult.OK Or strFile.ToUpper = "RINGTONEBACKUP" Or strFile = "" Then
                 MsgBox("You have canceled Saving Contact Ringtones.", , "Canceled")
             Else
 
@@ -215,6 +216,7 @@ Public Class frmRingtones
                 Next
 
                 oOutputfile.Close()
+                AppSession.Dispose()
 
                 Try
                     MsgBox("Ringtones have been saved. Your backup file is stored in: " & strFile, , "Save Successful")
@@ -258,11 +260,12 @@ Public Class frmRingtones
             Dim MyCollectionLoad As New Microsoft.VisualBasic.Collection
             ' The restore dialog opens in the application directory.
             ofdRestoreFile.InitialDirectory = GetApplicationDirectory()
-            ofdRestoreFile.ShowDialog()
+            Dim RestoreRes As DialogResult = ofdRestoreFile.ShowDialog()
 
             Dim strFile As String = ofdRestoreFile.FileName
 
-            If strFile.ToUpper = "RINGTONEBACKUP" Or strFile = "" Then
+            ' As in the save, a Cancel after an earlier restore still holds that file name.
+            If RestoreRes <> DialogResult.OK Or strFile.ToUpper = "RINGTONEBACKUP" Or strFile = "" Then
                 MsgBox("You have Canceled Restoring Contact Ringtones.", , "Canceled")
             Else
                 Try
@@ -409,6 +412,9 @@ Public Class frmRingtones
                         End Try
 
                         Try
+                            ' The second pass ends by throwing on the Nothing that its last read
+                            ' returns, so the session is disposed here.
+                            AppSession.Dispose()
                             pnlSaving.Visible = False
                             lvContacts.Enabled = True
                             If booError Then

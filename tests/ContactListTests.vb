@@ -57,11 +57,18 @@ Public Class ContactListTests
                 Assert.Equal("########## melreRel2 KeepMyTones - Ringtones  ###########", lines(3))
                 Assert.All(lines.Take(5), Sub(l) Assert.StartsWith("#", l))
                 Assert.Equal({"Adams, Jane~/tones/a.mp3", "Clark, Ann~/tones/c.wma"}, lines.Skip(5))
+
+                ' The dialog still holds the earlier file name when this Cancel is pressed.
+                File.Delete(backup)
+                Answer("Cancel", "OK")
+                list.MenuItem3.PerformClick()
+                Assert.Equal("Canceled", Asked.Last())
+                Assert.False(File.Exists(backup))
             End Sub)
     End Sub
 
     <Fact>
-    Public Sub RestoreRefusesAnotherFileAndAppliesABackupLoggingMissingTones()
+    Public Sub RestoreRefusesAnotherFileAndAppliesABackupLoggingMissingTonesAndCancelChangesNothing()
         UiDriver.Run("Adams, Jane" & vbLf & "Baker, Tom" & vbTab & "/tones/b.wma" & vbLf,
             Sub(main)
                 Dim list As KeepMyTones.frmRingtones = ContactList(main)
@@ -81,6 +88,12 @@ Public Class ContactListTests
                 Dim log As String = Path.Combine(Path.GetDirectoryName(GetType(KeepMyTones.frmRingtones).Assembly.Location), "ErrorLog.txt")
                 Assert.Contains("baker, tom~Missing: /tones/gone.wma", File.ReadAllText(log))
                 Assert.Equal({"Adams, Jane=Yes", "Baker, Tom=No"}, Rows(list))
+
+                TestFile("contacts.txt", "Adams, Jane", "Baker, Tom")
+                Answer("OK", "Cancel", "OK")
+                list.MenuItem4.PerformClick()
+                Assert.Equal("Canceled", Asked.Last())
+                Assert.Equal({"Adams, Jane", "Baker, Tom"}, File.ReadAllLines(Path.Combine(Folder, "contacts.txt")))
             End Sub)
     End Sub
 

@@ -37,16 +37,18 @@ Public Class StartScreenTests
     End Sub
 
     <Fact>
-    Public Sub StartScreenExitAnsweredNoStaysAndYesOnceQuits()
+    Public Sub StartScreenExitOrCloseAnsweredNoStaysAndYesOnceQuits()
         UiDriver.Run("",
             Sub(main)
-                Answer("No", "Yes", "No")
+                Answer("No", "No", "Yes", "No")
                 main.MenuItem1.PerformClick()
+                Assert.True(main.Visible)
+                main.Close()
                 Assert.True(main.Visible)
                 main.MenuItem1.PerformClick()
                 WaitFor(Function() main.IsDisposed)
             End Sub)
-        Assert.Equal({"Exit?", "Exit?"}, Asked)
+        Assert.Equal({"Exit?", "Exit?", "Exit?"}, Asked)
     End Sub
 
     <Fact>
