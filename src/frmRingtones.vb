@@ -154,16 +154,16 @@ Public Class frmRingtones
                 MsgBox("You have canceled Saving Contact Ringtones.", , "Canceled")
             Else
 
-                Dim NumTaskCounter As Integer = 0
+                Dim NumberofContacts As Integer = 0
 
                 AppSession = New OutlookSession()
                 AppContact = AppSession.Contacts.Items
 
                 'Get total number of contacts to be backed-up
-                NumTaskCounter = AppContact.Count
+                NumberofContacts = AppContact.Count
 
                 'Progress bar code
-                pbSaving.Maximum = NumTaskCounter
+                pbSaving.Maximum = NumberofContacts
                 ' Maximum is the contact count, and the value rises by one per contact, up to that
                 ' count.
                 pbSaving.Value = 0
@@ -176,7 +176,7 @@ Public Class frmRingtones
                 lvContacts.Enabled = False
 
 
-                Dim i As Integer = 0 'current task counter
+                Dim i As Integer = 0 'current contact counter
                 Dim FileAs As String = "" 'Contact Name
                 Dim RingTone As String = "" 'Contact RingTone
 
@@ -193,7 +193,7 @@ Public Class frmRingtones
 
                     i = i + 1
                     pbSaving.Value = i
-                    lblSaving.Text = "Saving ( " & i & " of " & NumTaskCounter & " )"
+                    lblSaving.Text = "Saving ( " & i & " of " & NumberofContacts & " )"
                     lblSaving.Update()
                     lblSaving.Refresh()
 
@@ -256,8 +256,6 @@ Public Class frmRingtones
             strError = strError + "##  KeepMyTones Error Log ##" & ControlChars.NewLine
             strError = strError + "#########################" & ControlChars.NewLine
 
-            Dim MyCollectionSplit As New Microsoft.VisualBasic.Collection
-            Dim MyCollectionLoad As New Microsoft.VisualBasic.Collection
             ' The restore dialog opens in the application directory.
             ofdRestoreFile.InitialDirectory = GetApplicationDirectory()
             Dim RestoreRes As DialogResult = ofdRestoreFile.ShowDialog()
@@ -272,35 +270,35 @@ Public Class frmRingtones
                     'initlize variables
                     Dim FileAs As String = ""
                     Dim RingTone As String = ""
-                    Dim SideLoadLine As Integer = 0
+                    Dim HeaderLineCount As Integer = 0
 
                     If System.IO.File.Exists(strFile) = True Then
 
                         Try
                             Dim Reader As System.IO.StreamReader
 
-                            Dim isItSideLine As Integer = 0
-                            Dim isItLoadLine As Integer = 0
+                            Dim EntryLineCount As Integer = 0
+                            Dim EntryNumber As Integer = 0
 
                             Try
                                 Reader = New System.IO.StreamReader(strFile)
                                 Using Reader
-                                    Dim OutputRow As String
+                                    Dim InputRow As String
                                     Do
                                         'Read line-by-line to determine length
 
-                                        OutputRow = Reader.ReadLine
+                                        InputRow = Reader.ReadLine
 
                                         ' Counting pass: lines starting with "#" are header lines,
                                         ' and every other line, blank ones included, counts as a
                                         ' contact entry.
-                                        If Mid(OutputRow, 1, 1) = "#" Then
-                                            SideLoadLine = SideLoadLine + 1
+                                        If Mid(InputRow, 1, 1) = "#" Then
+                                            HeaderLineCount = HeaderLineCount + 1
                                         Else
-                                            isItSideLine = isItSideLine + 1
+                                            EntryLineCount = EntryLineCount + 1
                                         End If
 
-                                    Loop Until OutputRow Is Nothing
+                                    Loop Until InputRow Is Nothing
                                 End Using
                             Catch ex As Exception
                                 MsgBox(ex.Message)
@@ -310,7 +308,7 @@ Public Class frmRingtones
                             ' A valid backup has exactly five lines starting with "#", the header
                             ' that the save writes. Any other count rejects the file before any
                             ' contact is touched.
-                            If SideLoadLine = 5 Then
+                            If HeaderLineCount = 5 Then
                             Else
                                 MsgBox("This is not the KeepMyTones - RingTone Backup File. Please choose another file and continue.", , "Wrong File")
                                 Cursor.Current = Cursors.Default
@@ -319,8 +317,8 @@ Public Class frmRingtones
 
                             ' The counting pass also counts its final read, which returns Nothing
                             ' and does not start with "#", so one is taken off. For example, 5
-                            ' header lines and 3 entries make isItSideLine 4, giving 3 contacts.
-                            Dim NumberofContacts As Integer = isItSideLine - 1
+                            ' header lines and 3 entries make EntryLineCount 4, giving 3 contacts.
+                            Dim NumberofContacts As Integer = EntryLineCount - 1
 
                             AppSession = New OutlookSession()
                             AppContact = AppSession.Contacts.Items
@@ -338,7 +336,7 @@ Public Class frmRingtones
                             ' entry.
                             Dim sr As New System.IO.StreamReader(strFile)
 
-                            Dim RestoreCount As Integer = 0
+                            Dim HeaderLineNumber As Integer = 0
                             Using (sr)
                                 Dim line2 As String
                                 Do
@@ -346,11 +344,11 @@ Public Class frmRingtones
                                     If Mid(line2, 1, 1) = "#" Then
 
                                         'Validate backup file
-                                        RestoreCount = RestoreCount + 1
+                                        HeaderLineNumber = HeaderLineNumber + 1
                                         ' The fourth "#" line must equal the fourth header line
                                         ' written on save, after trimming. Change both places
                                         ' together.
-                                        If RestoreCount = 4 Then
+                                        If HeaderLineNumber = 4 Then
                                             If line2.ToString.Trim <> "########## melreRel2 KeepMyTones - Ringtones  ###########" Then
                                                 MsgBox("This is not the KeepMyTones - RingTone Backup File. Please choose another file and continue.", , "Wrong File")
                                                 Cursor.Current = Cursors.Default
@@ -370,9 +368,9 @@ Public Class frmRingtones
                                             ' fields are used.
                                             RingTone = strs(1).ToString
 
-                                            isItLoadLine = isItLoadLine + 1
-                                            pbSaving.Value = isItLoadLine
-                                            lblSaving.Text = "Restoring ( " & isItLoadLine & " of " & NumberofContacts & " )"
+                                            EntryNumber = EntryNumber + 1
+                                            pbSaving.Value = EntryNumber
+                                            lblSaving.Text = "Restoring ( " & EntryNumber & " of " & NumberofContacts & " )"
                                             lblSaving.Update()
                                             lblSaving.Refresh()
 
