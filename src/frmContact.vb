@@ -291,11 +291,11 @@ Public Class frmContact
 
         ' Init runs on every play because stop_track shuts FMOD down with fmod_Close.
         fmod_Init(44100, 16, 0)
-        Dim fstream As IntPtr = fmod_getStream(TempRingtonePath)
+        Dim namePointer As IntPtr = fmod_getStream(TempRingtonePath)
 
         ' The stream is opened from the pointer built by fmod_getStream, whose buffer stays pinned
         ' until FMOD has read it. The length is read from the returned handle.
-        soundHandle = fmod_Open(fstream, 304, 0, 0)
+        soundHandle = fmod_Open(namePointer, 304, 0, 0)
         If gch.IsAllocated Then
             gch.Free()
         End If

@@ -94,10 +94,7 @@ Public Class frmMain2
 
 #Region "Button & Menu Events"
 
-    ''' <summary>
-    ''' This handles MenuItem3, the About item.
-    ''' </summary>
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         Dim newAbout As New frmAbout
         newAbout.Show()
         ' The start screen is hidden rather than closed, because closing it runs the Closing
