@@ -57,15 +57,15 @@ Public Class frmContact
         For Each c In AppContact
             ' Contacts are matched on FileAs, and only the first match is read. If no contact
             ' matches, the label and buttons keep their previous state.
-            If c.FileAs.ToString = name Then
+            If c.FileAs = name Then
 
                 Try
                     ' An empty RingTone means the contact has no ringtone, so Play and Stop are
                     ' disabled.
                     If Not c.RingTone = "" Then
 
-                        TempRingtonePath = c.RingTone.ToString
-                        lblRingtone.Text = c.RingTone.ToString
+                        TempRingtonePath = c.RingTone
+                        lblRingtone.Text = c.RingTone
                         ' Mid is 1-based, so starting at Length - 2 takes the last three
                         ' characters. For example, "\x\song.mp3" has length 11, so this takes
                         ' "mp3" from position 9. A path shorter than 3 characters makes Mid throw,
@@ -131,7 +131,7 @@ Public Class frmContact
                     For Each c In AppContact
                         ' Like the load, this changes only the first contact whose FileAs equals
                         ' ConName.
-                        If c.FileAs.ToString = ConName Then
+                        If c.FileAs = ConName Then
                             Try
                                 c.RingTone = ""
                                 lblRingtone.Text = "No Ringtone Selected"
@@ -156,7 +156,7 @@ Public Class frmContact
 
                 End Try
             Catch ex As Exception
-                MsgBox(ex.Message.ToString, MsgBoxStyle.OkOnly, "Remove Ringtone")
+                MsgBox(ex.Message, MsgBoxStyle.OkOnly, "Remove Ringtone")
             End Try
         Else
 
@@ -208,7 +208,7 @@ Public Class frmContact
                 Dim c As Microsoft.WindowsMobile.PocketOutlook.Contact
                 Try
                     For Each c In AppContact
-                        If c.FileAs.ToString = ConName Then
+                        If c.FileAs = ConName Then
                             Try
                                 c.RingTone = TempRingtonePath
                                 lblRingtone.Text = TempRingtonePath

@@ -59,10 +59,8 @@ Public Class frmRingtones
         For Each objCon In AppContact
 
             lviCon = New ListViewItem
-            Dim ConName As String
 
-            ConName = objCon.FileAs.ToString
-            lviCon.Text = ConName
+            lviCon.Text = objCon.FileAs
 
             Try
                 ' A ringtone that cannot be read is shown as "No", the same as no ringtone.
@@ -89,8 +87,7 @@ Public Class frmRingtones
             ' With nothing selected, Item(0) throws, and the Catch asks the user to pick a
             ' contact.
             Dim SelectedCon As Integer = lvContacts.SelectedIndices.Item(0)
-            Dim name As String = lvContacts.Items(SelectedCon).Text()
-            ConName = name
+            ConName = lvContacts.Items(SelectedCon).Text
             Dim newFrm As New frmContact()
             newFrm.Show()
         Catch ex As Exception
@@ -197,11 +194,11 @@ Public Class frmRingtones
                     lblSaving.Update()
                     lblSaving.Refresh()
 
-                    FileAs = objCon.FileAs.ToString
+                    FileAs = objCon.FileAs
                     Try
                         ' Reading RingTone can throw. That contact is then left out of the backup,
                         ' but it still advances the progress count.
-                        If objCon.RingTone.ToString <> "" Then
+                        If objCon.RingTone <> "" Then
                             RingTone = objCon.RingTone
                             ' One "Name~TonePath" line per contact that has a ringtone. Restore
                             ' splits on "~", so this format must stay in step with it.
@@ -349,7 +346,7 @@ Public Class frmRingtones
                                         ' written on save, after trimming. Change both places
                                         ' together.
                                         If HeaderLineNumber = 4 Then
-                                            If line2.ToString.Trim <> "########## melreRel2 KeepMyTones - Ringtones  ###########" Then
+                                            If line2.Trim <> "########## melreRel2 KeepMyTones - Ringtones  ###########" Then
                                                 MsgBox("This is not the KeepMyTones - RingTone Backup File. Please choose another file and continue.", , "Wrong File")
                                                 Cursor.Current = Cursors.Default
                                                 pnlSaving.Visible = False
@@ -362,11 +359,11 @@ Public Class frmRingtones
                                         Dim strs() As String = line2.Split("~"c)
 
                                         Try
-                                            FileAs = strs(0).ToString
+                                            FileAs = strs(0)
                                             ' A line without "~" fails here and is skipped without
                                             ' advancing the progress bar. Only the first two "~"
                                             ' fields are used.
-                                            RingTone = strs(1).ToString
+                                            RingTone = strs(1)
 
                                             EntryNumber = EntryNumber + 1
                                             pbSaving.Value = EntryNumber
